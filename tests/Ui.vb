@@ -52,10 +52,10 @@ Module Ui
     End Sub
 
     Private Sub CloseAll()
-        Dim f5 = Forms.Form5
         Form5.isSending = False
-        If f5.sendThread IsNot Nothing Then PumpUntil(Function() Not f5.sendThread.IsAlive)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            Dim f5 = TryCast(f, Form5)
+            If f5?.sendThread IsNot Nothing Then PumpUntil(Function() Not f5.sendThread.IsAlive)
             f.Dispose()
         Next
         Forms.Form1 = Nothing
