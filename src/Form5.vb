@@ -30,8 +30,8 @@ Public Class Form5
             "Processing.NDI.Lib.x64.dll"
         }
     ''' <summary>
-    ''' Shared flag polled by the send loop. Clearing it ends the loop after the current frame and
-    ''' its sleep, and only then are the frame and sender disposed.
+    ''' Shared flag polled by the send loop. Clearing it, or a new start replacing sendThread, ends the
+    ''' loop after the current frame and its sleep, and only then are the frame and sender disposed.
     ''' </summary>
     Public Shared isSending As Boolean = False
 
@@ -40,8 +40,13 @@ Public Class Form5
     Public Sub StartSending()
         ' 开启后台线程发送
         isSending = True
-        ' A background thread does not keep the process alive on exit.
-        sendThread = New Threading.Thread(AddressOf SendInBackground)
+        ' A background thread does not keep the process alive on exit. After a quick stop the new
+        ' thread waits for the old loop to end, so one sender runs at a time.
+        Dim previous As Thread = sendThread
+        sendThread = New Threading.Thread(Sub()
+                                              If previous IsNot Nothing Then previous.Join()
+                                              SendInBackground()
+                                          End Sub)
         sendThread.IsBackground = True
         sendThread.Start()
         ' The source name is read once when the sender is created, so editing it while sending
@@ -164,8 +169,8 @@ Public Class Form5
                     Dim ch As String = line(k).ToString()
                     ' 使用临时的 path 来测量宽度，不会添加到最终 path
                     Try
-                        Using tempPath As New Drawing2D.GraphicsPath()
-                            tempPath.AddString(ch, New FontFamily(localFont.Name), CInt(localFont.Style), fontSize, New Point(0, 0), fmt)
+                        Using tempPath As New Drawing2D.GraphicsPath(), family As New FontFamily(localFont.Name)
+                            tempPath.AddString(ch, family, CInt(localFont.Style), fontSize, New Point(0, 0), fmt)
                             Dim bounds As RectangleF = tempPath.GetBounds()
                             totalWidth += bounds.Width
                             ' Characters whose measurement throws are left out of both the total
@@ -242,10 +247,13 @@ Public Class Form5
                             tempBounds = tb.GetBounds()
                             ' Subtracting the glyph's bounds offset puts its visible left (or top)
                             ' edge exactly at curStartPosition, so spacing is measured between
-                            ' inked edges.
+                            ' inked edges. A glyph with no ink, such as a space, keeps the average
+                            ' width.
                             stringBaselineOffsetX = tempBounds.X
                             stringBaselineOffsetY = tempBounds.Y
-                            lineHeight = tempBounds.Width
+                            If tempBounds.Width > 0 Then
+                                lineHeight = tempBounds.Width
+                            End If
                         End Using
                         ' 新起始位置
                         If Not vertical Then
@@ -310,11 +318,12 @@ Public Class Form5
                     ' inner half of each stroke.
                     Dim tmpWidth As Single = outlineWidth * (1.0F + outlineAlpha * 0.1F) ' 描边叠加强度
                     Dim tmpAlpha = CInt(outlineColorAlpha * (1 / (outlineAlpha + 1)))
-                    Dim tempPen As New Pen(Color.FromArgb(tmpAlpha, outline.Color), tmpWidth)
-                    tempPen.LineJoin = Drawing2D.LineJoin.Round ' 设置描边样式为柔和
-                    If tmpWidth > 0 Then
-                        graphics.DrawPath(tempPen, path)
-                    End If
+                    Using tempPen As New Pen(Color.FromArgb(tmpAlpha, outline.Color), tmpWidth)
+                        tempPen.LineJoin = Drawing2D.LineJoin.Round ' 设置描边样式为柔和
+                        If tmpWidth > 0 Then
+                            graphics.DrawPath(tempPen, path)
+                        End If
+                    End Using
                 Next
             End If
             ' 从 path 中获取边界并生成渐变笔刷
@@ -341,6 +350,8 @@ Public Class Form5
             End If
 
             localFont.Dispose()
+            path.Dispose()
+            fmt.Dispose()
         Next
     End Sub
 
@@ -399,6 +410,7 @@ Public Class Form5
 
     ' 后台线程方法：独立完成 NDI 发送逻辑
     Private Sub SendInBackground()
+        Dim ndiFrame As NewTek.NDI.VideoFrame = Nothing
         Try
             ' The sender and the last frame are disposed when the loop ends or an exception leaves
             ' this block.
@@ -408,12 +420,11 @@ Public Class Form5
                 Dim lastFrameRateDen As Integer = -1
                 Dim lastFrameWidth As Integer = -1
                 Dim lastFrameHeight As Integer = -1
-                Dim ndiFrame As NewTek.NDI.VideoFrame = Nothing
 
                 Dim width As Integer, height As Integer
                 Dim dpiScaleFactor As Single
 
-                While isSending
+                While isSending AndAlso sendThread Is Thread.CurrentThread
                     Dim wid As Integer
                     Dim hid As Integer
                     Dim aspectRatio As Single
@@ -575,6 +586,8 @@ Public Class Form5
                     OutputYHJ,
                     temp,
                     ZiJuCoefficient) ' 传递字间距因子
+                            format.Dispose()
+                            pen.Dispose()
                             ' 发送NDI
                             sender.Send(ndiFrame)
 
@@ -583,15 +596,16 @@ Public Class Form5
                         End Using
                     End Using
                 End While
-
-                ' 在退出循环前，释放最后创建的 NDI 帧资源
-                If ndiFrame IsNot Nothing Then
-                    ndiFrame.Dispose()
-                End If
             End Using
         Catch ex As Exception
-            ' 异常处理：弹窗提示
+            ' 异常处理：弹窗提示，并复位发送标记、按钮和 Form1 的标记
             MessageBox.Show("发送 NDI 数据时出现错误：" & ex.Message, "错误", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.Invoke(Sub() StopSending())
+        Finally
+            ' 释放最后创建的 NDI 帧资源
+            If ndiFrame IsNot Nothing Then
+                ndiFrame.Dispose()
+            End If
         End Try
     End Sub
 

@@ -80,17 +80,18 @@ Public Class Form7
         ' 判断是否是Ctrl或Alt键，并区分左右键
         If key = Keys.ControlKey Then
             ' The key code only says "Ctrl" without a side, so the physical left and right keys
-            ' are queried. Left is checked first and wins if both are held. If neither reports,
+            ' are queried; only the high bit (held now) counts, not the "pressed since the last
+            ' call" bit. Left is checked first and wins if both are held. If neither reports,
             ' the generic ControlKey or Menu is kept.
-            If GetAsyncKeyState(VK_LCONTROL) <> 0 Then
+            If GetAsyncKeyState(VK_LCONTROL) < 0 Then
                 key = Keys.LControlKey
-            ElseIf GetAsyncKeyState(VK_RCONTROL) <> 0 Then
+            ElseIf GetAsyncKeyState(VK_RCONTROL) < 0 Then
                 key = Keys.RControlKey
             End If
         ElseIf key = Keys.Menu Then  ' Alt键在. NET中表示为Menu
-            If GetAsyncKeyState(VK_LMENU) <> 0 Then
+            If GetAsyncKeyState(VK_LMENU) < 0 Then
                 key = Keys.LMenu
-            ElseIf GetAsyncKeyState(VK_RMENU) <> 0 Then
+            ElseIf GetAsyncKeyState(VK_RMENU) < 0 Then
                 key = Keys.RMenu
             End If
         End If
@@ -142,6 +143,11 @@ Public Class Form7
         If form1 IsNot Nothing Then
             form1.SetShortcuts(UpKey, DownKey, DownKey2, EmptyKey)
         End If
+    End Sub
+
+    Private Sub Form7_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        ' 关闭注册表键
+        rk.Close()
     End Sub
 
     Private Sub Form7_Load(sender As Object, e As EventArgs) Handles MyBase.Load

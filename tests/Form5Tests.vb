@@ -98,8 +98,8 @@ Public Class Form5Tests
             End Sub)
     End Sub
 
-    ' The caption drawing: the second line scaled by 双语缩放, character spacing, vertical text,
-    ' and blank or whitespace-only text drawn as nothing.
+    ' The caption drawing: the second line scaled by 双语缩放, character spacing (a space keeps its
+    ' room), vertical text, and blank or whitespace-only text drawn as nothing.
     <Fact>
     Public Sub CaptionDrawingScalesSpacesAndTurnsTheText()
         Run(Sub()
@@ -111,6 +111,10 @@ Public Class Form5Tests
                 f5.ComboBox1.Text = "1"
                 f5.ComboBox4.Text = "1.0"
                 Assert.True(Ink(NextFrame(f5)).Width > full.Width * 1.5)
+                Form1.nowText = "H H"
+                Dim spaced = Ink(NextFrame(f5)).Width
+                Form1.nowText = "HH"
+                Assert.True(spaced > Ink(NextFrame(f5)).Width * 1.2, "a space takes no room")
                 f5.ComboBox4.Text = "默认"
                 f5.CheckBox3.Checked = True
                 ' The lines stand side by side, from the position rightwards.
