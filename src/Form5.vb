@@ -422,18 +422,18 @@ Public Class Form5
                 Dim lastFrameHeight As Integer = -1
 
                 Dim width As Integer, height As Integer
-                Dim dpiScaleFactor As Single
+                Dim frameAspectRatio As Single
 
                 While isSending AndAlso sendThread Is Thread.CurrentThread
                     Dim wid As Integer
                     Dim hid As Integer
                     Dim aspectRatio As Single
                     Dim NDItext As String
-                    Dim value1 As Integer
-                    Dim value2 As Integer
-                    Dim value3 As Integer
-                    Dim value4 As Integer
-                    Dim value5 As Integer
+                    Dim positionX As Integer
+                    Dim positionY As Integer
+                    Dim textSize As Integer
+                    Dim outlineSize As Integer
+                    Dim shadowSize As Integer
 
                     ' 安全地从UI线程获取画幅参数
                     Me.Invoke(Sub()
@@ -467,12 +467,12 @@ Public Class Form5
 
                         width = wid
                         height = hid
-                        ' The value stored in dpiScaleFactor is the picture aspect ratio:
-                        ' 1920/1080 ≈ 1.778 for landscape, or 1080/1920 = 0.5625 for portrait.
-                        dpiScaleFactor = aspectRatio
+                        ' The picture aspect ratio: 1920/1080 ≈ 1.778 for landscape, or
+                        ' 1080/1920 = 0.5625 for portrait.
+                        frameAspectRatio = aspectRatio
 
                         ' 创建 NDI 帧（逐行扫描）
-                        ndiFrame = New NewTek.NDI.VideoFrame(width, height, dpiScaleFactor, currentFrameRateNum, currentFrameRateDen, NewTek.NDIlib.frame_format_type_e.frame_format_type_progressive)
+                        ndiFrame = New NewTek.NDI.VideoFrame(width, height, frameAspectRatio, currentFrameRateNum, currentFrameRateDen, NewTek.NDIlib.frame_format_type_e.frame_format_type_progressive)
                         ' 更新记录的参数
                         lastFrameWidth = wid
                         lastFrameHeight = hid
@@ -481,7 +481,7 @@ Public Class Form5
                     End If
 
                     If ndiFrame Is Nothing Then
-                        ndiFrame = New NewTek.NDI.VideoFrame(width, height, dpiScaleFactor, 30000, 1001, NewTek.NDIlib.frame_format_type_e.frame_format_type_progressive)
+                        ndiFrame = New NewTek.NDI.VideoFrame(width, height, frameAspectRatio, 30000, 1001, NewTek.NDIlib.frame_format_type_e.frame_format_type_progressive)
                     End If
 
                     NDItext = ""
@@ -490,8 +490,7 @@ Public Class Form5
                     ' 在NDI输出中显示当前文本
                     If ForceRefresh Then
                         ' 如果手动触发，则强制更新文本
-                        Dim customText As String = Form1.nowText '这里是随着输入的文字变化的
-                        NDItext = customText
+                        NDItext = Form1.nowText '这里是随着输入的文字变化的
                         ForceRefresh = False
                     Else
                         Me.Invoke(Sub() NDItext = Form1.nowText)
@@ -499,11 +498,11 @@ Public Class Form5
 
                     ' 从UI线程获取用户调节的滚动条的值
                     Me.Invoke(Sub()
-                                  value1 = TrackBar1.Value
-                                  value2 = TrackBar2.Value
-                                  value3 = TrackBar3.Value
-                                  value4 = TrackBar4.Value
-                                  value5 = TrackBar5.Value
+                                  positionX = TrackBar1.Value
+                                  positionY = TrackBar2.Value
+                                  textSize = TrackBar3.Value
+                                  outlineSize = TrackBar4.Value
+                                  shadowSize = TrackBar5.Value
                               End Sub)
 
                     ' The bitmap is built directly on the NDI frame's buffer and stride, so
@@ -512,10 +511,10 @@ Public Class Form5
                     ' same.
                     Using bitmap As New Bitmap(ndiFrame.Width, ndiFrame.Height, ndiFrame.Stride, System.Drawing.Imaging.PixelFormat.Format32bppPArgb, ndiFrame.BufferPtr)
                         Using graphics As Graphics = Graphics.FromImage(bitmap)
-                            Dim srcv1_tyj As String
-                            Dim temp As Single
-                            Dim OutputYHJ As String
-                            Dim OutputNewbeding As String
+                            Dim lineSpacingText As String
+                            Dim lineSpacing As Single
+                            Dim lineRatioText As String
+                            Dim charSpacingText As String
                             Dim ZiJuCoefficient As Single
 
                             ' The buffer keeps the previous frame's pixels, so it must be cleared
@@ -534,38 +533,38 @@ Public Class Form5
                             End If
 
                             ' 计算文字大小和描边大小
-                            Dim settext_size As Single = CSng(value3 + ndiFT.Size * 0.1)
-                            Dim samplePer = settext_size / 100
+                            Dim settext_size As Single = CSng(textSize + ndiFT.Size * 0.1)
+                            Dim sizeScale = settext_size / 100
 
                             ' The pen carries the miaobianse colour and alpha into DrawPrettyText.
                             ' Width example: TrackBar4 at 50 gives 50/5×1.1 = 11.
-                            Dim pen As New Pen(miaobianse, CSng(value4 / 5 * samplePer))
+                            Dim pen As New Pen(miaobianse, CSng(outlineSize / 5 * sizeScale))
 
                             ' 获取竖排文本的选项
                             Dim isVertical As Boolean = CheckBox3.Checked
 
-                            srcv1_tyj = ""
-                            temp = 0
+                            lineSpacingText = ""
+                            lineSpacing = 0
                             Me.Invoke(Sub()
-                                          srcv1_tyj = ComboBox3.Text
+                                          lineSpacingText = ComboBox3.Text
                                           ' Line spacing falls back to 0 if the text does not
                                           ' parse, so lines then touch.
-                                          If Not Single.TryParse(srcv1_tyj, temp) Then
-                                              temp = 0
+                                          If Not Single.TryParse(lineSpacingText, lineSpacing) Then
+                                              lineSpacing = 0
                                           End If
                                       End Sub)
-                            OutputYHJ = "" '双语缩放combobox的值
-                            Me.Invoke(Sub() OutputYHJ = ComboBox1.Text)
+                            lineRatioText = "" '双语缩放combobox的值
+                            Me.Invoke(Sub() lineRatioText = ComboBox1.Text)
 
-                            OutputNewbeding = "" '字距调整文本
+                            charSpacingText = "" '字距调整文本
 
                             ZiJuCoefficient = 0.0F  ' 将字间距因子默认设置为 0F
                             ' 在另一个线程中访问ComboBox控件，所以使用Me.Invoke方法来确保在UI线程上执行操作
                             Me.Invoke(Sub()
-                                          OutputNewbeding = ComboBox4.Text
+                                          charSpacingText = ComboBox4.Text
                                           ' "默认" or any unparsable text gives 0, which selects the
                                           ' whole-line drawing path in DrawPrettyText.
-                                          If OutputNewbeding = "默认" OrElse Not Single.TryParse(OutputNewbeding, ZiJuCoefficient) Then
+                                          If charSpacingText = "默认" OrElse Not Single.TryParse(charSpacingText, ZiJuCoefficient) Then
                                               ZiJuCoefficient = 0.0F
                                           End If
                                       End Sub)
@@ -574,17 +573,17 @@ Public Class Form5
                     NDItext,
                     settext_size,
                     ndiFT,
-                    New Point(value1,
-                            value2),
+                    New Point(positionX,
+                            positionY),
                     format,
                     pen,
                     isVertical,
                     c51,
                     c52,
-                    CInt(value5 / 10 * samplePer),
-                    CInt(value4 / 10 * samplePer),
-                    OutputYHJ,
-                    temp,
+                    CInt(shadowSize / 10 * sizeScale),
+                    CInt(outlineSize / 10 * sizeScale),
+                    lineRatioText,
+                    lineSpacing,
                     ZiJuCoefficient) ' 传递字间距因子
                             format.Dispose()
                             pen.Dispose()
