@@ -21,8 +21,8 @@ Public Class Form5
     ''' settext_size.
     ''' </summary>
     Public ndiFT As New Font("黑体", 100, FontStyle.Bold)
-    Public c51 As Color = Color.White
-    Public c52 As Color = Color.Yellow
+    Public gradientStartColor As Color = Color.White
+    Public gradientEndColor As Color = Color.Yellow
     Public miaobianse As Color = Color.Black
     Public ndibackcolor As Color = Color.Transparent
     Private ReadOnly requiredDlls As New List(Of String) From {
@@ -106,8 +106,8 @@ Public Class Form5
                                   ByVal format As StringFormat,
                                   ByVal outline As Pen,
                                   ByVal vertical As Boolean,
-                                  ByVal c51 As Color,
-                                  ByVal c52 As Color,
+                                  ByVal gradientStartColor As Color,
+                                  ByVal gradientEndColor As Color,
                                   ByVal shadowOffset As Integer,
                                   ByVal outlineWidth As Integer,
                                   ByVal comboBoxRatioText As String,
@@ -217,10 +217,10 @@ Public Class Form5
 
                 Dim curStartPosition As Single = lineStartX
                 If vertical Then curStartPosition = lineStartY
-                Dim lineHeight As Single = avgCharWidth ' 当前字符占用的长度，用于计算下一个字符的位置
+                Dim charLength As Single = avgCharWidth ' 当前字符占用的长度，用于计算下一个字符的位置
                 For k As Integer = 0 To line.Length - 1
                     Dim ch As String = line(k).ToString()
-                    lineHeight = avgCharWidth ' 每次绘制新字符时重置为平均宽度，防止上个字符影响下一个字符位置
+                    charLength = avgCharWidth ' 每次绘制新字符时重置为平均宽度，防止上个字符影响下一个字符位置
                     ' 创建临时路径用于获取字符的尺寸
                     Dim tempPath As Drawing2D.GraphicsPath
                     Try
@@ -228,7 +228,7 @@ Public Class Form5
                             testPath.AddString(ch, localFont.FontFamily, CInt(localFont.Style), fontSize, New Point(0, 0), charFormat)
                             Dim bounds As RectangleF = testPath.GetBounds()
                             If bounds.Width > 0 Then
-                                lineHeight = bounds.Width
+                                charLength = bounds.Width
                             End If
                         End Using
                     Catch
@@ -240,8 +240,8 @@ Public Class Form5
                     Try
                         ' 获取当前字符的边界，以便将左上角调整到 (0,0)
                         Dim tempBounds As RectangleF = New RectangleF(0, 0, 0, 0)
-                        Dim stringBaselineOffsetY As Single = 0
-                        Dim stringBaselineOffsetX As Single = 0
+                        Dim glyphOffsetY As Single = 0
+                        Dim glyphOffsetX As Single = 0
                         Using tb As New Drawing2D.GraphicsPath()
                             tb.AddString(ch, localFont.FontFamily, CInt(localFont.Style), fontSize, New Point(0, 0), charFormat)
                             tempBounds = tb.GetBounds()
@@ -249,21 +249,21 @@ Public Class Form5
                             ' edge exactly at curStartPosition, so spacing is measured between
                             ' inked edges. A glyph with no ink, such as a space, keeps the average
                             ' width.
-                            stringBaselineOffsetX = tempBounds.X
-                            stringBaselineOffsetY = tempBounds.Y
+                            glyphOffsetX = tempBounds.X
+                            glyphOffsetY = tempBounds.Y
                             If tempBounds.Width > 0 Then
-                                lineHeight = tempBounds.Width
+                                charLength = tempBounds.Width
                             End If
                         End Using
                         ' 新起始位置
                         If Not vertical Then
-                            tempPath.AddString(ch, localFont.FontFamily, CInt(localFont.Style), fontSize, New PointF(curStartPosition - stringBaselineOffsetX, o.Y), charFormat)
+                            tempPath.AddString(ch, localFont.FontFamily, CInt(localFont.Style), fontSize, New PointF(curStartPosition - glyphOffsetX, o.Y), charFormat)
                             ' The position advances by this glyph's measured width plus the fixed
                             ' gap.
-                            curStartPosition += lineHeight + charSpacingLength
+                            curStartPosition += charLength + charSpacingLength
                         Else
-                            tempPath.AddString(ch, localFont.FontFamily, CInt(localFont.Style), fontSize, New PointF(o.X, curStartPosition - stringBaselineOffsetY), charFormat)
-                            curStartPosition += lineHeight + charSpacingLength
+                            tempPath.AddString(ch, localFont.FontFamily, CInt(localFont.Style), fontSize, New PointF(o.X, curStartPosition - glyphOffsetY), charFormat)
+                            curStartPosition += charLength + charSpacingLength
                         End If
 
                         path.AddPath(tempPath, False)
@@ -271,10 +271,10 @@ Public Class Form5
                         ' 如果获取尺寸失败，则直接绘制字符
                         If Not vertical Then
                             graphics.DrawString(ch, localFont, New SolidBrush(outline.Color), New PointF(curStartPosition, o.Y))
-                            curStartPosition += lineHeight + charSpacingLength
+                            curStartPosition += charLength + charSpacingLength
                         Else
                             graphics.DrawString(ch, localFont, New SolidBrush(outline.Color), New PointF(o.X, curStartPosition))
-                            curStartPosition += lineHeight + charSpacingLength
+                            curStartPosition += charLength + charSpacingLength
                         End If
                     End Try
                     ' 释放临时路径
@@ -288,18 +288,17 @@ Public Class Form5
 
 
             ' -------- 描边、阴影及填充 --------
-            Dim outlineWidthFloat As Single = outline.Width ' 描边宽度
             Dim outlineColorAlpha As Integer = outline.Color.A ' 描边颜色的 alpha 值（透明度）
 
             If shadowOffset > 0 Then
-                For shadowAlpha = 1 To 10 ' 10 层阴影，控制深度
+                For shadowLayer = 1 To 10 ' 10 层阴影，控制深度
                     ' The ten layers step diagonally down and right. With an offset of 6 they sit
                     ' at 1.2, 2.4, … 12 pixels.
-                    Dim x = CSng(shadowAlpha * shadowOffset / 5)
-                    Dim y = CSng(shadowAlpha * shadowOffset / 5)
+                    Dim x = CSng(shadowLayer * shadowOffset / 5)
+                    Dim y = CSng(shadowLayer * shadowOffset / 5)
                     ' Alpha falls as A/(n+1): for A = 255, that gives 128, 85, … 23. The farthest
                     ' layers are the faintest.
-                    Dim tmpAlpha = CInt(outlineColorAlpha * (1 / (shadowAlpha + 1))) ' 调整阴影透明度
+                    Dim tmpAlpha = CInt(outlineColorAlpha * (1 / (shadowLayer + 1))) ' 调整阴影透明度
                     Using shadowBrush As New SolidBrush(Color.FromArgb(tmpAlpha, outline.Color))
                         graphics.TranslateTransform(x, y)
                         graphics.FillPath(shadowBrush, path)
@@ -312,12 +311,12 @@ Public Class Form5
 
             If outlineWidth > 0 Then
                 ' 设置描边透明度并绘制描边
-                For outlineAlpha = 1 To 10
+                For outlineLayer = 1 To 10
                     ' Widths grow by 10% per pass; for a width of 6 they run 6.6 … 12, while alpha
                     ' drops. This softens the outer edge, and the fill drawn later covers the
                     ' inner half of each stroke.
-                    Dim tmpWidth As Single = outlineWidth * (1.0F + outlineAlpha * 0.1F) ' 描边叠加强度
-                    Dim tmpAlpha = CInt(outlineColorAlpha * (1 / (outlineAlpha + 1)))
+                    Dim tmpWidth As Single = outlineWidth * (1.0F + outlineLayer * 0.1F) ' 描边叠加强度
+                    Dim tmpAlpha = CInt(outlineColorAlpha * (1 / (outlineLayer + 1)))
                     Using tempPen As New Pen(Color.FromArgb(tmpAlpha, outline.Color), tmpWidth)
                         tempPen.LineJoin = Drawing2D.LineJoin.Round ' 设置描边样式为柔和
                         If tmpWidth > 0 Then
@@ -329,12 +328,12 @@ Public Class Form5
             ' 从 path 中获取边界并生成渐变笔刷
             Dim bounds2 As RectangleF = path.GetBounds()
 
-            ' For vertical text the gradient runs left (c51) to right (c52); for horizontal text
-            ' it runs top (c51) to bottom (c52).
+            ' For vertical text the gradient runs from left to right; for horizontal text it runs
+            ' from top to bottom.
             If vertical Then
                 Using gradientBrush As New Drawing2D.LinearGradientBrush(New PointF(bounds2.Left, bounds2.Top),
                                                                            New PointF(bounds2.Right, bounds2.Top),
-                                                                           c51, c52)
+                                                                           gradientStartColor, gradientEndColor)
                     graphics.FillPath(gradientBrush, path)
                 End Using
                 ' The advance uses the unscaled size, not the line's scaled font size. For
@@ -343,7 +342,7 @@ Public Class Form5
             Else
                 Using gradientBrush As New Drawing2D.LinearGradientBrush(New PointF(bounds2.Left, bounds2.Top),
                                                                            New PointF(bounds2.Left, bounds2.Bottom),
-                                                                           c51, c52)
+                                                                           gradientStartColor, gradientEndColor)
                     graphics.FillPath(gradientBrush, path)
                 End Using
                 yOffset += bounds2.Height + lineSpacing * size
@@ -578,8 +577,8 @@ Public Class Form5
                     format,
                     pen,
                     isVertical,
-                    c51,
-                    c52,
+                    gradientStartColor,
+                    gradientEndColor,
                     CInt(shadowSize / 10 * sizeScale),
                     CInt(outlineSize / 10 * sizeScale),
                     lineRatioText,
@@ -624,7 +623,7 @@ Public Class Form5
 
         If result = DialogResult.OK Then
 
-            c51 = cd.Color ' 将选定的颜色赋给文字颜色
+            gradientStartColor = cd.Color ' 将选定的颜色赋给文字颜色
             Label13.BackColor = cd.Color
         End If
     End Sub
@@ -637,7 +636,7 @@ Public Class Form5
 
         If result = DialogResult.OK Then
 
-            c52 = cd.Color ' 将选定的颜色赋给文字颜色
+            gradientEndColor = cd.Color ' 将选定的颜色赋给文字颜色
             Label14.BackColor = cd.Color
         End If
     End Sub
@@ -677,7 +676,7 @@ Public Class Form5
         Dim result As DialogResult = cd.ShowDialog()
 
         If result = DialogResult.OK Then
-            c51 = cd.Color ' 将选定的颜色赋给文字颜色
+            gradientStartColor = cd.Color ' 将选定的颜色赋给文字颜色
         End If
     End Sub
 
@@ -862,7 +861,7 @@ vbCrLf, vbCrLf) & String.Join(vbCrLf, missingDlls)
             Dim ndi_fdColor As String = CStr(key.GetValue("c51", String.Empty))
             If Not String.IsNullOrEmpty(ndi_fdColor) Then
                 Dim backColor1Color As Color = ColorTranslator.FromHtml(ndi_fdColor)
-                c51 = backColor1Color
+                gradientStartColor = backColor1Color
                 Label13.BackColor = backColor1Color
             End If
 
@@ -870,7 +869,7 @@ vbCrLf, vbCrLf) & String.Join(vbCrLf, missingDlls)
             Dim backColor2Str As String = CStr(key.GetValue("c52", String.Empty))
             If Not String.IsNullOrEmpty(backColor2Str) Then
                 Dim backColor2Color As Color = ColorTranslator.FromHtml(backColor2Str)
-                c52 = backColor2Color
+                gradientEndColor = backColor2Color
                 Label14.BackColor = backColor2Color
             End If
 
@@ -1049,8 +1048,8 @@ vbCrLf, vbCrLf) & String.Join(vbCrLf, missingDlls)
         key.SetValue("ndi_fd", ndi_fdfontName)
 
         ' 将自定义字幕的颜色保存到注册表
-        key.SetValue("c51", ColorTranslator.ToHtml(c51))
-        key.SetValue("c52", ColorTranslator.ToHtml(c52))
+        key.SetValue("c51", ColorTranslator.ToHtml(gradientStartColor))
+        key.SetValue("c52", ColorTranslator.ToHtml(gradientEndColor))
         key.SetValue("c53", ColorTranslator.ToHtml(miaobianse))
         ' ToHtml writes named colours such as Transparent by name and others as #RRGGBB without
         ' alpha.
@@ -1102,8 +1101,8 @@ vbCrLf, vbCrLf) & String.Join(vbCrLf, missingDlls)
         Dim R As MsgBoxResult = MsgBox("是否需要恢复NDI所有参数到默认设置？", MsgBoxStyle.YesNo, "提示")
         If R = MsgBoxResult.Yes Then
             ndiFT = New Font("黑体", 100, FontStyle.Bold)
-            c51 = Color.White
-            c52 = Color.Yellow
+            gradientStartColor = Color.White
+            gradientEndColor = Color.Yellow
             miaobianse = Color.Black
             ndibackcolor = Color.Transparent
 

@@ -69,8 +69,8 @@ Public Class Form5Tests
                 f5.Button5.PerformClick()
                 Dim before = Ink(NextFrame(f5))
                 Assert.Single(Answering(DialogResult.OK, Sub() f5.Button4.PerformClick()))
-                f5.c51 = Color.Red
-                f5.c52 = Color.Red
+                f5.gradientStartColor = Color.Red
+                f5.gradientEndColor = Color.Red
                 f5.TrackBar3.Value = 200
                 Dim frame = NextFrame(f5)
                 Assert.True(Ink(frame).Height > before.Height * 1.5)
@@ -164,8 +164,8 @@ Public Class Form5Tests
         Run(Sub()
                 Dim f5 = ShowForm5()
                 f5.ndiFT = New Font("DejaVu Serif", 50, FontStyle.Italic)
-                f5.c51 = Color.Red
-                f5.c52 = Color.Blue
+                f5.gradientStartColor = Color.Red
+                f5.gradientEndColor = Color.Blue
                 f5.miaobianse = Color.Lime
                 f5.ndibackcolor = Color.Navy
                 f5.CheckBox2.Checked = False
@@ -185,7 +185,7 @@ Public Class Form5Tests
                     again.Show()
                     Assert.Equal(f5.ndiFT, again.ndiFT)
                     Assert.Equal({Color.Red.ToArgb(), Color.Blue.ToArgb(), Color.Lime.ToArgb(), Color.Navy.ToArgb(), Color.Red.ToArgb()},
-                                 {again.c51.ToArgb(), again.c52.ToArgb(), again.miaobianse.ToArgb(), again.ndibackcolor.ToArgb(), again.Label13.BackColor.ToArgb()})
+                                 {again.gradientStartColor.ToArgb(), again.gradientEndColor.ToArgb(), again.miaobianse.ToArgb(), again.ndibackcolor.ToArgb(), again.Label13.BackColor.ToArgb()})
                     Assert.Equal({False, True, True}, {again.CheckBox2.Checked, again.CheckBox3.Checked, again.RadioButton4.Checked})
                     Assert.Equal({150, 20, 30, 100, 1500}, {again.TrackBar3.Value, again.TrackBar4.Value, again.TrackBar5.Value, again.TrackBar1.Value, again.TrackBar2.Value})
                     Assert.Equal({"150", "1500"}, {again.Label7.Text, again.Label10.Text})
@@ -199,7 +199,7 @@ Public Class Form5Tests
     Public Sub RestoreDefaultsAsksFirst()
         Run(Sub()
                 Dim f5 = ShowForm5()
-                f5.c51 = Color.Red
+                f5.gradientStartColor = Color.Red
                 f5.CheckBox3.Checked = True
                 f5.TrackBar3.Value = 150
                 f5.Label7.Text = "150"
@@ -207,11 +207,11 @@ Public Class Form5Tests
                 Answering(DialogResult.OK, Sub() f5.Button9.PerformClick())
 
                 Assert.Equal({"提示"}, Answering(DialogResult.No, Sub() f5.Button8.PerformClick()))
-                Assert.Equal({Color.Red.ToArgb(), 150}, {f5.c51.ToArgb(), f5.TrackBar3.Value})
+                Assert.Equal({Color.Red.ToArgb(), 150}, {f5.gradientStartColor.ToArgb(), f5.TrackBar3.Value})
                 Assert.True(f5.CheckBox3.Checked)
 
                 Answering(DialogResult.Yes, Sub() f5.Button8.PerformClick())
-                Assert.Equal({Color.White.ToArgb(), 100}, {f5.c51.ToArgb(), f5.TrackBar3.Value})
+                Assert.Equal({Color.White.ToArgb(), 100}, {f5.gradientStartColor.ToArgb(), f5.TrackBar3.Value})
                 Assert.Equal({"100", "29.97"}, {f5.Label7.Text, f5.ComboBox2.Text})
                 Assert.False(f5.CheckBox3.Checked)
                 Dim key = Registry.CurrentUser.OpenSubKey("Software\ledsys")
