@@ -841,9 +841,8 @@ vbCrLf, vbCrLf) & String.Join(vbCrLf, missingDlls)
 
     Private Sub Form5_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' 注册表创建
-        Dim key As RegistryKey = Registry.CurrentUser
         ' CreateSubKey opens the key under HKCU, creating it if it is missing.
-        key = key.CreateSubKey(path)
+        Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(path)
 
         ' 检查注册表是否存在键值对参数
         If key IsNot Nothing Then
@@ -924,32 +923,32 @@ vbCrLf, vbCrLf) & String.Join(vbCrLf, missingDlls)
             ' 设置字体大小滚动条
             Dim ndi_ftset As String = CStr(key.GetValue("ndi_ftsize"))
             If Not String.IsNullOrEmpty(ndi_ftset) Then
-                Label7.Text = CStr(ndi_ftset)
+                Label7.Text = ndi_ftset
                 ' TrackBar.Value throws if the stored number is outside Minimum–Maximum.
                 TrackBar3.Value = CInt(ndi_ftset)
             End If
             ' 设置描边大小滚动条
             Dim ndi_ftsetyy As String = CStr(key.GetValue("ndi_ftyy"))
             If Not String.IsNullOrEmpty(ndi_ftsetyy) Then
-                Label8.Text = CStr(ndi_ftsetyy)
+                Label8.Text = ndi_ftsetyy
                 TrackBar4.Value = CInt(ndi_ftsetyy)
             End If
             ' 水平位置
             Dim ndi_xps As String = CStr(key.GetValue("ndi_point_x"))
             If Not String.IsNullOrEmpty(ndi_xps) Then
-                Label9.Text = CStr(ndi_xps)
+                Label9.Text = ndi_xps
                 TrackBar1.Value = CInt(ndi_xps)
             End If
             ' 垂直位置
             Dim ndi_yps As String = CStr(key.GetValue("ndi_point_y"))
             If Not String.IsNullOrEmpty(ndi_yps) Then
-                Label10.Text = CStr(ndi_yps)
+                Label10.Text = ndi_yps
                 TrackBar2.Value = CInt(ndi_yps)
             End If
             ' 阴影大小
             Dim ndi_yydsize As String = CStr(key.GetValue("ndi_yydsize"))
             If Not String.IsNullOrEmpty(ndi_yydsize) Then
-                Label18.Text = CStr(ndi_yydsize)
+                Label18.Text = ndi_yydsize
                 TrackBar5.Value = CInt(ndi_yydsize)
             End If
             ' 设置combobox的默认值
@@ -1038,13 +1037,11 @@ vbCrLf, vbCrLf) & String.Join(vbCrLf, missingDlls)
     End Sub
 
     Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click '保存参数
-        Dim key = Registry.CurrentUser
-        key = key.CreateSubKey(path)
+        Dim key = Registry.CurrentUser.CreateSubKey(path)
 
         ' 写入字体设置
-        Dim ndi_fdfont As Font = ndiFT
         Dim fontConverter As New FontConverter()
-        Dim ndi_fdfontName As String = fontConverter.ConvertToString(ndi_fdfont)
+        Dim ndi_fdfontName As String = fontConverter.ConvertToString(ndiFT)
         key.SetValue("ndi_fd", ndi_fdfontName)
 
         ' 将自定义字幕的颜色保存到注册表
@@ -1132,9 +1129,7 @@ vbCrLf, vbCrLf) & String.Join(vbCrLf, missingDlls)
 
             ' Only the keys below are rewritten; the saved font and colour keys stay as they were
             ' and are loaded again next time unless Save is pressed.
-            Dim key = Registry.CurrentUser
-
-            key = key.CreateSubKey(path)
+            Dim key = Registry.CurrentUser.CreateSubKey(path)
             key.SetValue("ndi_ftyy", Label8.Text) '保存描边大小
             key.SetValue("ndi_yydsize", Label18.Text) '保存阴影大小
             key.SetValue("ndi_ftsize", Label7.Text) '保存文字大小
