@@ -36,10 +36,10 @@ Public Class Form1
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' 读取 Form7 保存的快捷键
         Dim key As RegistryKey = Registry.CurrentUser.CreateSubKey(path)
-        UpKey = CInt([Enum].Parse(GetType(Keys), key.GetValue("Hotkey_UpKey", UpKey.ToString)))
-        DownKey = CInt([Enum].Parse(GetType(Keys), key.GetValue("Hotkey_DownKey", DownKey.ToString)))
-        DownKey2 = CInt([Enum].Parse(GetType(Keys), key.GetValue("Hotkey_DownKey2", DownKey2.ToString)))
-        EmptyKey = CInt([Enum].Parse(GetType(Keys), key.GetValue("Hotkey_EmptyKey", EmptyKey.ToString)))
+        UpKey = DirectCast([Enum].Parse(GetType(Keys), key.GetValue("Hotkey_UpKey", UpKey.ToString)), Keys)
+        DownKey = DirectCast([Enum].Parse(GetType(Keys), key.GetValue("Hotkey_DownKey", DownKey.ToString)), Keys)
+        DownKey2 = DirectCast([Enum].Parse(GetType(Keys), key.GetValue("Hotkey_DownKey2", DownKey2.ToString)), Keys)
+        EmptyKey = DirectCast([Enum].Parse(GetType(Keys), key.GetValue("Hotkey_EmptyKey", EmptyKey.ToString)), Keys)
         key.Close()
 
         ' 控件获得焦点时取消焦点，空格键不会点击它们

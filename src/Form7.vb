@@ -165,10 +165,10 @@ Public Class Form7
 
         ' A value name that is missing falls back to the property default. Text that is not a Keys
         ' name makes Enum.Parse throw.
-        UpKey = CInt([Enum].Parse(GetType(Keys), upKeyStr))
-        DownKey = CInt([Enum].Parse(GetType(Keys), downKeyStr))
-        DownKey2 = CInt([Enum].Parse(GetType(Keys), downKeyStr2))
-        EmptyKey = CInt([Enum].Parse(GetType(Keys), emptyKeyStr))
+        UpKey = DirectCast([Enum].Parse(GetType(Keys), upKeyStr), Keys)
+        DownKey = DirectCast([Enum].Parse(GetType(Keys), downKeyStr), Keys)
+        DownKey2 = DirectCast([Enum].Parse(GetType(Keys), downKeyStr2), Keys)
+        EmptyKey = DirectCast([Enum].Parse(GetType(Keys), emptyKeyStr), Keys)
 
         AddHandler ButtonUp.GotFocus, AddressOf Kongjian_GotFocus
         AddHandler ButtonDown.GotFocus, AddressOf Kongjian_GotFocus
